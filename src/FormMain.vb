@@ -63,13 +63,16 @@ Public Class FormMain
         ' DecoderTime holds ticks since midnight; 12:00:00 is 432,000,000,000.
         dtCustomTime.Value = Date.Today.AddTicks(MesParametres.DecoderTime)
         numSensibilite.Value = MesParametres.Niveau
+        rb9600.Checked = (MesParametres.Vitesse = 9600)
+        rb19200.Checked = Not rb9600.Checked
     End Sub
 
     Private Sub EcrireParametre()
         MesParametres.PortCom = cbPortCOM.Text
         MesParametres.AdresseIP = ipAdresse.Valeur
         MesParametres.DecoderTime = dtCustomTime.Value.TimeOfDay.Ticks
-        MesParametres.Niveau = Convert.ToInt32(numSensibilite.Value)
+        MesParametres.Niveau = System.Convert.ToInt32(numSensibilite.Value)
+        MesParametres.Vitesse = If(rb9600.Checked, 9600, 19200)
         MesParametres.EcrireConfig()
     End Sub
 
@@ -93,8 +96,10 @@ Public Class FormMain
                 MonPortCom.Close()
                 MonPortCom = Nothing
             ElseIf Not MonClientUDP Is Nothing Then
-                MonClientUDP.Close()
+                ' The thread is aborted before its socket is closed: the other way round, Mono can
+                ' crash on the abort.
                 MonThreadReceptionUDP.Abort()
+                MonClientUDP.Close()
                 MonClientUDP = Nothing
             End If
         Catch Exp As SocketException

@@ -45,6 +45,9 @@ Public Class MasqueIP
         '///pas de direction par les flèches directionnels
         '///</summary>
         Me.InterceptArrowKeys = False
+        ' ReadOnly keeps the base class from rewriting the text on each key press, so that
+        ' OnKeyPress alone edits the selected group.
+        Me.ReadOnly = True
     End Sub
 
     '///<summary>
@@ -96,7 +99,7 @@ Public Class MasqueIP
     Private Sub MesureCaracteresTexte()
         Dim Graphique = Me.CreateGraphics
         ' Cumulative widths: index i holds the width of the first i+1 characters, which
-        ' OnMouseClick compares with the click X.
+        ' OnMouseUp compares with the click X.
         ReDim _MesureCaractere(Me.Text.Length - 1)
         For i As Integer = 0 To _MesureCaractere.Length - 1
             _MesureCaractere(i) = Graphique.MeasureString(Me.Text.Substring(0, i + 1), Me.Font, Me.Width).Width
@@ -105,7 +108,10 @@ Public Class MasqueIP
 
 #End Region
 
-    Protected Overrides Sub OnMouseClick(ByVal e As System.Windows.Forms.MouseEventArgs)
+    ''' <summary>
+    ''' Mouse up rather than click: Mono's up-down text box passes no click on to the control.
+    ''' </summary>
+    Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim _i As Integer = 0
 
         ' Finds the first character whose cumulative width passes the click. Index 3, the space
