@@ -56,9 +56,7 @@ Public Class FormMain
             cbPortCOM.SelectedIndex = 0
         End If
 
-        If cbPortCOM.Text = "UDP" Then
-            ipAdresse.Valeur = MesParametres.AdresseIP
-        End If
+        ipAdresse.Valeur = MesParametres.AdresseIP
 
         ' DecoderTime holds ticks since midnight; 12:00:00 is 432,000,000,000.
         dtCustomTime.Value = Date.Today.AddTicks(MesParametres.DecoderTime)

@@ -104,6 +104,7 @@ Public Class MasqueIP
         For i As Integer = 0 To _MesureCaractere.Length - 1
             _MesureCaractere(i) = Graphique.MeasureString(Me.Text.Substring(0, i + 1), Me.Font, Me.Width).Width
         Next
+        Graphique.Dispose()
     End Sub
 
 #End Region
