@@ -170,7 +170,7 @@ Public Class FormMain
 
 #Region " Scope Send COM "
 
-    Private Sub btStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btStart.Click, btStop.Click, btAck.Click, btRepeter.Click, btTime.Click, btSensibilite.Click, btDistantLoopID.Click, btEtat.Click, btDistantLevel.Click
+    Private Sub btCommande_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btStart.Click, btStop.Click, btAck.Click, btRepeter.Click, btTime.Click, btSensibilite.Click, btDistantLoopID.Click, btEtat.Click, btDistantLevel.Click
         If sender Is btStart Then
             SendData(Chr(27) & Chr(7))
         ElseIf sender Is btStop Then
@@ -234,13 +234,13 @@ Public Class FormMain
 
     Private Sub DataReceivedUdp()
         ' Datagrams from any sender are accepted, not only from RemoteIP.
-        Dim RIPR As New IPEndPoint(IPAddress.Any, 2008)
+        Dim ExpediteurIP As New IPEndPoint(IPAddress.Any, 2008)
         Dim Bytes As Byte()
 
         ' The loop has no exit; the thread ends only through the Abort in CloseConnection.
         While (True)
             Try
-                Bytes = MonClientUDP.Receive(RIPR)
+                Bytes = MonClientUDP.Receive(ExpediteurIP)
                 BeginInvoke(New DelegateDataReceived(AddressOf DataReceived), System.Text.Encoding.Default.GetString(Bytes))
             Catch Exp As SocketException
                 Console.WriteLine("SendDataUDP " & Exp.ErrorCode & " " & Exp.Message)
