@@ -77,8 +77,8 @@ Public Class MasqueIP
     Private Sub ConvertirVersTexte()
         ' The value must split into four dot-separated parts of at most three characters each.
         ' Fewer parts throw, and longer parts shift the fixed group offsets.
-        Dim _temp = _Valeur.Split(".")
-        MyBase.Text = _temp(0).PadLeft(3, "0") + " . " + _temp(1).PadLeft(3, "0") + " . " + _temp(2).PadLeft(3, "0") + " . " + _temp(3).PadLeft(3, "0")
+        Dim groupes = _Valeur.Split(".")
+        MyBase.Text = groupes(0).PadLeft(3, "0") + " . " + groupes(1).PadLeft(3, "0") + " . " + groupes(2).PadLeft(3, "0") + " . " + groupes(3).PadLeft(3, "0")
         MesureCaracteresTexte()
     End Sub
 
@@ -86,10 +86,10 @@ Public Class MasqueIP
     '///traduction du format d'affichage vers la valeur
     '///</summary>
     Private Sub ConvertirVersValeur()
-        Dim _temp = Me.Text.Replace(" . ", ".").Split(".")
+        Dim groupes = Me.Text.Replace(" . ", ".").Split(".")
         ' Leading zeros are stripped, and an all-zero group is kept as one digit: "010" gives "10"
         ' and "000" gives "0".
-        _Valeur = _temp(0).TrimStart("0").PadLeft(1, "0") + "." + _temp(1).TrimStart("0").PadLeft(1, "0") + "." + _temp(2).TrimStart("0").PadLeft(1, "0") + "." + _temp(3).TrimStart("0").PadLeft(1, "0")
+        _Valeur = groupes(0).TrimStart("0").PadLeft(1, "0") + "." + groupes(1).TrimStart("0").PadLeft(1, "0") + "." + groupes(2).TrimStart("0").PadLeft(1, "0") + "." + groupes(3).TrimStart("0").PadLeft(1, "0")
         RaiseEvent ChangementValeur(Me)
     End Sub
 
@@ -268,7 +268,7 @@ Public Class MasqueIP
     End Sub
 #End Region
 
-    Private Sub MasqueHeure_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+    Private Sub MasqueIP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         ' Only the first focus selects the first group. Later focus keeps the group last used.
         If _SelectionLongueur = 0 Then
             SelectionParDefaut()
